@@ -389,17 +389,17 @@ Public Class Form1
         bb3.getPrimarySurface.FillPie(brushBlue, CInt(apaX + xOff) - 3, CInt(apaY + yOff) - 3, 5, 5, 0, 360)
 
         If flightMode = 0 Then
-            bb3.getPrimarySurface.DrawLine(GDGreen, xOff, yOff, shipDirX + xOff, shipDirY + yOff)
+            bb3.getPrimarySurface.DrawLine(GDGreen, xOff, yOff, CSng(shipDirX + xOff), CSng(shipDirY + yOff))
         End If
         If flightMode = 1 Then
-            bb3.getPrimarySurface.DrawLine(GDGreen, xOff, yOff, shipDirX + xOff, shipDirY + yOff)
+            bb3.getPrimarySurface.DrawLine(GDGreen, xOff, yOff, CSng(shipDirX + xOff), CSng(shipDirY + yOff))
             bb3.getPrimarySurface.FillPie(WhiteBrush, CInt(shipDirX + xOff) - 3, CInt(shipDirY + yOff) - 3, 5, 5, 0, 360)
         End If
         If flightMode = 2 Then
             bb3.getPrimarySurface.FillPie(WhiteBrush, CInt(shipDirX + xOff) - 3, CInt(shipDirY + yOff) - 3, 5, 5, 0, 360)
         End If
 
-        bb3.getPrimarySurface.DrawEllipse(GDGray, xOff - (pixelRadiusX / 2), yOff - (pixelRadiusY / 2), pixelRadiusX, pixelRadiusY)
+        bb3.getPrimarySurface.DrawEllipse(GDGray, CSng(xOff - (pixelRadiusX / 2)), CSng(yOff - (pixelRadiusY / 2)), pixelRadiusX, pixelRadiusY)
 
         bb3.renderPrimarySurface()
 
@@ -412,8 +412,8 @@ Public Class Form1
         Static offsetY As Integer
         Static factorX As Double
         Static factorY As Double
-        Static mapImageEarth As Bitmap = New Bitmap(Application.StartupPath & "\images\EarthLo.jpg")
-        Static mapImageMoon As Bitmap = New Bitmap(Application.StartupPath & "\images\Moon.jpg")
+        Static mapImageEarth As Bitmap = New Bitmap(Application.StartupPath & "/images/EarthLo.jpg")
+        Static mapImageMoon As Bitmap = New Bitmap(Application.StartupPath & "/images/Moon.jpg")
         sourceWidth = 640
         sourceHeight = 320
         ' Any other body leaves the previous map in place. Before the first match only the black
