@@ -3,11 +3,10 @@
 Public Class StartTests
     <Fact>
     Public Sub WindowOpensWithItsTabsAndThePollingList()
-        Using form As orbiterMC.Form1 = StartForm()
-            Assert.Equal("Mission Control for Orbiter", form.Text)
-            Assert.True(form.Visible)
-            Dim tabs As TabControl = form.Controls.Find("TabControl1", True)(0)
-            Assert.Equal({"Orbiter", "Staging", "Tracking", "Fuel", "Flight"}, tabs.TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToArray())
+        Using run As New Session()
+            Assert.Equal("Mission Control for Orbiter", run.Form.Text)
+            Assert.True(run.Form.Visible)
+            Assert.Equal({"Orbiter", "Staging", "Tracking", "Fuel", "Flight"}, run.Form.TabControl1.TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToArray())
             Assert.Equal({"ORB:SIMTIME", "ORB:TimeAccel", "SHIP:FOCUS:Name", "SHIP:FOCUS:Elements1", "SHIP:FOCUS:Alt", "SHIP:FOCUS:EQUPOS", "SHIP:FOCUS:NavModeStates", "SHIP:FOCUS:Status2:1", "SHIP:FOCUS:Attitude"}, orbiterMC.nRequests.Cast(Of String).ToArray())
         End Using
     End Sub
