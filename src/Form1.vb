@@ -710,15 +710,14 @@ Public Class Form1
             Dim simTimeSeconds As Double
             Dim simTimeHours, simTimeMinutes, simTimeSec As String
             ' Example: 3725.4 s gives hours "1" → "001", minutes 62 Mod 60 → "02" and seconds
-            ' Round(5.4) → "05", shown as 001:02:05.
+            ' Int(5.4) → "05", shown as 001:02:05.
             simTimeSeconds = s(2)
             ' The whole part is taken by splitting the text on '.', which relies on '.' being the
             ' current culture's decimal separator.
             simTimeHours = (simTimeSeconds / 3600).ToString.Split(".")(0)
             simTimeMinutes = ((simTimeSeconds / 60).ToString.Split(".")(0)) Mod 60
             If simTimeMinutes = 60 Then simTimeMinutes = 0
-            simTimeSec = Math.Round(simTimeSeconds Mod 60, 0)
-            ' Rounding 59.5 s or more gives 60, which is shown as 00.
+            simTimeSec = Int(simTimeSeconds Mod 60)
             If simTimeSec = 60 Then simTimeSec = 0
             If simTimeSec.Length = 1 Then simTimeSec = "0" & simTimeSec
             If simTimeMinutes.Length = 1 Then simTimeMinutes = "0" & simTimeMinutes
