@@ -68,7 +68,7 @@ Public Class TCPConnection
     End Sub
 
     Private Sub raiseDataReceived(ByVal line As Object)
-        RaiseEvent DataReceived(Me, line, Text.Encoding.UTF8.GetByteCount(line) + 2)
+        RaiseEvent DataReceived(Me, CStr(line), Text.Encoding.UTF8.GetByteCount(CStr(line)) + 2)
     End Sub
 End Class
 

@@ -116,9 +116,8 @@ Public Class DisplayTests
             Assert.True(PumpUntil(Function() PixelAt(orbit, cx, 183) = Color.RoyalBlue.ToArgb()))
             run.Form.Button9.PerformClick()
             ' In Free, dragging puts the planet's centre under the mouse.
-            Dim mouse As Reflection.MethodInfo() = {"OnMouseDown", "OnMouseMove", "OnMouseUp"}.Select(Function(name) GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)).ToArray()
-            For Each handler As Reflection.MethodInfo In mouse
-                handler.Invoke(orbit, {New MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0)})
+            For Each handler As String In {"OnMouseDown", "OnMouseMove", "OnMouseUp"}
+                Mouse(orbit, handler, New MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0))
             Next
             Assert.True(PumpUntil(Function() PixelAt(orbit, 195, 99) = yellow))
             Assert.True(run.Shows(orbit, "TRACKMODE: Free", Color.SlateGray, orbit.Width - 155, 10))
