@@ -2,16 +2,6 @@
 ''' Jobs 2 to 7 and 14: the link to the server, through Form1's buttons, against the stand-in.
 ''' </summary>
 Public Class LinkTests
-    Private Shared Function Listen() As TcpListener
-        Dim listener As New TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Return listener
-    End Function
-
-    Private Shared Function PortOf(ByVal listener As TcpListener) As String
-        Return CType(listener.LocalEndpoint, IPEndPoint).Port.ToString()
-    End Function
-
     <Fact>
     Public Sub ConnectStartsThePollingChain()
         Using run As New Session()
