@@ -53,7 +53,7 @@ Public Class Form1
         Next
     End Function
     Private Function removeRequets(ByVal index As Integer)
-        nRequests.Remove(nRequests(index))
+        nRequests.Remove(index)
 
     End Function
     ''' <summary>
@@ -297,7 +297,10 @@ Public Class Form1
         Static RadDeg As Double = 180 / Math.PI
         Static DegRad As Double = Math.PI / 180
         Static earthRadius As Double = 6378.1
+        Static moonRadius As Double = 1737.4
         Dim sX As ShipElements = focusShip
+        ' Radii are in km. The Moon has its own, as on the map; any other body is drawn as Earth.
+        Dim bodyRadius As Double = If(sX.ke.majorbody = "Moon", moonRadius, earthRadius)
         bb3.getPrimarySurface.Clear(Color.Black)
         Static WhiteBrush As SolidBrush = New SolidBrush(Color.Lime)
         Static GDGray As Pen = New Pen(Color.Gray)
@@ -321,9 +324,10 @@ Public Class Form1
         bb3.getPrimarySurface.DrawString("trL: " & CStr(Math.Round(sX.ke.trl, 2)), f, WhiteBrush, 10, 130)
         bb3.getPrimarySurface.DrawString("LPe: " & CStr(sX.ke.lpe), f, WhiteBrush, 10, 150)
         bb3.getPrimarySurface.DrawString("MLe: " & CStr(sX.ke.mle), f, WhiteBrush, 10, 170)
-        ' The radius minus 6378.1 km in metres gives altitude, e.g. 6,578,100 m shows as "200K".
-        bb3.getPrimarySurface.DrawString("PeA: " & getExpString(sX.ke.peA - (earthRadius * 1000), 2), f, brushYellow, 10, 190)
-        bb3.getPrimarySurface.DrawString("ApA: " & getExpString(sX.ke.apA - (earthRadius * 1000), 2), f, brushBlue, 10, 210)
+        ' The radius minus the body's radius in metres gives altitude, e.g. 6,578,100 m around Earth
+        ' shows as "200K".
+        bb3.getPrimarySurface.DrawString("PeA: " & getExpString(sX.ke.peA - (bodyRadius * 1000), 2), f, brushYellow, 10, 190)
+        bb3.getPrimarySurface.DrawString("ApA: " & getExpString(sX.ke.apA - (bodyRadius * 1000), 2), f, brushBlue, 10, 210)
         bb3.getPrimarySurface.DrawString("PeR: " & getExpString(sX.ke.peA, 2), f, brushYellow, 10, 230)
         bb3.getPrimarySurface.DrawString("ApR: " & getExpString(sX.ke.apA, 2), f, brushBlue, 10, 250)
         bb3.getPrimarySurface.DrawString("PET: " & getExpString(sX.ke.pet, 2), f, brushYellow, 10, 270)
@@ -357,14 +361,14 @@ Public Class Form1
         apaX = (Math.Cos((sX.ke.lpe + 180) * DegRad)) * (sX.ke.apd) / maxRange
         apaY = -(Math.Sin((sX.ke.lpe + 180) * DegRad)) * (sX.ke.apd) / maxRange
 
-        shipDirX = (Math.Cos((sX.ke.trl + 0) * DegRad)) * (earthRadius * 1000 + sX.ke.altitude) / maxRange
-        shipDirY = -(Math.Sin((sX.ke.trl + 0) * DegRad)) * (earthRadius * 1000 + sX.ke.altitude) / maxRange
+        shipDirX = (Math.Cos((sX.ke.trl + 0) * DegRad)) * (bodyRadius * 1000 + sX.ke.altitude) / maxRange
+        shipDirY = -(Math.Sin((sX.ke.trl + 0) * DegRad)) * (bodyRadius * 1000 + sX.ke.altitude) / maxRange
 
 
-        ' This is the planet circle diameter in pixels, e.g. 12,756,200 m / 70,000 ≈ 182 px at the
-        ' default slider value.
-        pixelRadiusX = earthRadius * 2000 / maxRange
-        pixelRadiusY = earthRadius * 2000 / maxRange
+        ' This is the planet circle diameter in pixels, e.g. Earth's 12,756,200 m / 70,000 ≈ 182 px at
+        ' the default slider value.
+        pixelRadiusX = bodyRadius * 2000 / maxRange
+        pixelRadiusY = bodyRadius * 2000 / maxRange
 
         ' Modes 0 to 3 overwrite xOff and yOff every frame to centre the planet, ship, periapsis
         ' or apoapsis. Mode 4 keeps the offset left by mouse dragging.
@@ -546,7 +550,7 @@ Public Class Form1
             tRaw = "K"
             rawValue = rawValue / 1000
         End If
-        If rawValue > 1000000 Then
+        If rawValue >= 1000000 Then
             tRaw = "M"
             rawValue = rawValue / 1000000
         End If

@@ -127,6 +127,14 @@ Public Class DisplayTests
             ' The slider halves the metres per pixel: the planet's circle doubles.
             run.Form.TrackBar2.Value = 35000
             Assert.True(PumpUntil(Function() PixelAt(orbit, cx + 182, 184) = Color.Gray.ToArgb()))
+
+            ' Around the Moon, altitudes and the ship's line (at true longitude 0 there) start from
+            ' the Moon's radius.
+            run.WriteState(Session.Ship.Replace("0.01,51.6,120.5,45,", "0.01,51.6,120.5,0,").Replace("Elements1 = Earth", "Elements1 = Moon"))
+            Assert.True(PumpUntil(Function() run.Shows(orbit, "PeA: 4.97M", Color.Yellow, 10, 190)))
+            Assert.True(run.Shows(orbit, "ApA: 5.11M", Color.RoyalBlue, 10, 210))
+            Assert.True(PumpUntil(Function() PixelAt(orbit, cx + 40, 184) = shipLine))
+            Assert.Equal(Black, PixelAt(orbit, cx + 100, 184))
         End Using
     End Sub
 
