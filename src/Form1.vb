@@ -722,7 +722,6 @@ Public Class Form1
             simTimeMinutes = ((simTimeSeconds / 60).ToString.Split(".")(0)) Mod 60
             If simTimeMinutes = 60 Then simTimeMinutes = 0
             simTimeSec = Int(simTimeSeconds Mod 60)
-            If simTimeSec = 60 Then simTimeSec = 0
             If simTimeSec.Length = 1 Then simTimeSec = "0" & simTimeSec
             If simTimeMinutes.Length = 1 Then simTimeMinutes = "0" & simTimeMinutes
             If simTimeHours.Length = 1 Then simTimeHours = "00" & simTimeHours

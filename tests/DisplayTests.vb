@@ -79,7 +79,8 @@ Public Class DisplayTests
     Public Sub OrbitDisplayDrawsZoomsTracksAndDrags()
         ' Periapsis longitude 0 and true longitude 90: periapsis right of the planet, the ship
         ' above it.
-        Using run As New Session(Session.Ship.Replace("0.01,51.6,120.5,45,", "0.01,51.6,120.5,0,"))
+        Dim state As String = Session.Ship.Replace("0.01,51.6,120.5,45,", "0.01,51.6,120.5,0,")
+        Using run As New Session(state)
             run.ConnectAndPoll()
             run.Form.TabControl1.SelectedTab = run.Form.TabPage5
             Dim orbit As PictureBox = run.Form.orbitDisplay
@@ -130,7 +131,7 @@ Public Class DisplayTests
 
             ' Around the Moon, altitudes and the ship's line (at true longitude 0 there) start from
             ' the Moon's radius.
-            run.WriteState(Session.Ship.Replace("0.01,51.6,120.5,45,", "0.01,51.6,120.5,0,").Replace("Elements1 = Earth", "Elements1 = Moon"))
+            run.WriteState(state.Replace("Elements1 = Earth", "Elements1 = Moon"))
             Assert.True(PumpUntil(Function() run.Shows(orbit, "PeA: 4.97M", Color.Yellow, 10, 190)))
             Assert.True(run.Shows(orbit, "ApA: 5.11M", Color.RoyalBlue, 10, 210))
             Assert.True(PumpUntil(Function() PixelAt(orbit, cx + 40, 184) = shipLine))
