@@ -260,8 +260,8 @@ Public Class Form1
     End Function
     Public Function renderFuelDisplay()
         bb4.getPrimarySurface.Clear(Color.Black)
-        Static c1x As SolidBrush = New SolidBrush(Color.Lime)
-        Static brushWhite As SolidBrush = New SolidBrush(Color.Lime)
+        Static brushLevel As SolidBrush = New SolidBrush(Color.Lime)
+        Static brushLime As SolidBrush = New SolidBrush(Color.Lime)
         Static penWhite As Pen = New Pen(Color.White)
         Static oX As Integer
         Static oY As Integer
@@ -278,16 +278,16 @@ Public Class Form1
 
             ' Levels are fractions from 0 to 1, and the 100 px bar makes percent equal pixels. Up
             ' to 25 is red, 26 to 49 is yellow and 50 or more is lime.
-            If CInt(tX.getFuelLevel * 100) < 50 And CInt(tX.getFuelLevel * 100) > 25 Then c1x.Color = Color.Yellow
-            If CInt(tX.getFuelLevel * 100) <= 25 Then c1x.Color = Color.Red
-            If CInt(tX.getFuelLevel * 100) >= 50 Then c1x.Color = Color.Lime
+            If CInt(tX.getFuelLevel * 100) < 50 And CInt(tX.getFuelLevel * 100) > 25 Then brushLevel.Color = Color.Yellow
+            If CInt(tX.getFuelLevel * 100) <= 25 Then brushLevel.Color = Color.Red
+            If CInt(tX.getFuelLevel * 100) >= 50 Then brushLevel.Color = Color.Lime
             ' Tanks are 55 px apart, and the first is at x = 80 because m starts at 1.
             bb4.getPrimarySurface.DrawRectangle(penWhite, oX + (55 * m), oY - 1, 26, 101)
             ' The fill grows up from the bar bottom at oY + 100, e.g. 80% starts at oY + 20 and is
             ' 80 px tall.
-            bb4.getPrimarySurface.FillRectangle(c1x, oX + (55 * m) + 1, oY + (100 - CInt(tX.getFuelLevel * 100)), 25, CInt(tX.getFuelLevel * 100))
-            bb4.getPrimarySurface.DrawString("Tank " & m, Label2.Font, brushWhite, oX + (55 * m) - 4, oY - 25)
-            bb4.getPrimarySurface.DrawString(CInt(tX.getFuelLevel * 100) & "%", Label2.Font, brushWhite, oX + (55 * m), oY + 105)
+            bb4.getPrimarySurface.FillRectangle(brushLevel, oX + (55 * m) + 1, oY + (100 - CInt(tX.getFuelLevel * 100)), 25, CInt(tX.getFuelLevel * 100))
+            bb4.getPrimarySurface.DrawString("Tank " & m, Label2.Font, brushLime, oX + (55 * m) - 4, oY - 25)
+            bb4.getPrimarySurface.DrawString(CInt(tX.getFuelLevel * 100) & "%", Label2.Font, brushLime, oX + (55 * m), oY + 105)
         Next
         bb4.renderPrimarySurface()
 
@@ -302,7 +302,7 @@ Public Class Form1
         ' Radii are in km. The Moon has its own, as on the map; any other body is drawn as Earth.
         Dim bodyRadius As Double = If(sX.ke.majorbody = "Moon", moonRadius, earthRadius)
         bb3.getPrimarySurface.Clear(Color.Black)
-        Static WhiteBrush As SolidBrush = New SolidBrush(Color.Lime)
+        Static brushLime As SolidBrush = New SolidBrush(Color.Lime)
         Static GDGray As Pen = New Pen(Color.Gray)
         Static GDyellow As Pen = New Pen(Color.Yellow)
         Static GDBlue As Pen = New Pen(Color.RoyalBlue)
@@ -315,15 +315,15 @@ Public Class Form1
 
         Dim f As Font
         f = Label2.Font
-        bb3.getPrimarySurface.DrawString("Major Body: " & sX.ke.majorbody, f, WhiteBrush, 10, 10)
-        bb3.getPrimarySurface.DrawString("SMa: " & getExpString(sX.ke.sma, 4), f, WhiteBrush, 10, 30)
-        bb3.getPrimarySurface.DrawString("Alt: " & getExpString(sX.ke.altitude, 4), f, WhiteBrush, 10, 50)
-        bb3.getPrimarySurface.DrawString("Ecc: " & CStr(sX.ke.ecc), f, WhiteBrush, 10, 70)
-        bb3.getPrimarySurface.DrawString("Inc: " & CStr(sX.ke.inc), f, WhiteBrush, 10, 90)
-        bb3.getPrimarySurface.DrawString("LAN: " & CStr(sX.ke.lan), f, WhiteBrush, 10, 110)
-        bb3.getPrimarySurface.DrawString("trL: " & CStr(Math.Round(sX.ke.trl, 2)), f, WhiteBrush, 10, 130)
-        bb3.getPrimarySurface.DrawString("LPe: " & CStr(sX.ke.lpe), f, WhiteBrush, 10, 150)
-        bb3.getPrimarySurface.DrawString("MLe: " & CStr(sX.ke.mle), f, WhiteBrush, 10, 170)
+        bb3.getPrimarySurface.DrawString("Major Body: " & sX.ke.majorbody, f, brushLime, 10, 10)
+        bb3.getPrimarySurface.DrawString("SMa: " & getExpString(sX.ke.sma, 4), f, brushLime, 10, 30)
+        bb3.getPrimarySurface.DrawString("Alt: " & getExpString(sX.ke.altitude, 4), f, brushLime, 10, 50)
+        bb3.getPrimarySurface.DrawString("Ecc: " & CStr(sX.ke.ecc), f, brushLime, 10, 70)
+        bb3.getPrimarySurface.DrawString("Inc: " & CStr(sX.ke.inc), f, brushLime, 10, 90)
+        bb3.getPrimarySurface.DrawString("LAN: " & CStr(sX.ke.lan), f, brushLime, 10, 110)
+        bb3.getPrimarySurface.DrawString("trL: " & CStr(Math.Round(sX.ke.trl, 2)), f, brushLime, 10, 130)
+        bb3.getPrimarySurface.DrawString("LPe: " & CStr(sX.ke.lpe), f, brushLime, 10, 150)
+        bb3.getPrimarySurface.DrawString("MLe: " & CStr(sX.ke.mle), f, brushLime, 10, 170)
         ' The radius minus the body's radius in metres gives altitude, e.g. 6,578,100 m around Earth
         ' shows as "200K".
         bb3.getPrimarySurface.DrawString("PeA: " & getExpString(sX.ke.peA - (bodyRadius * 1000), 2), f, brushYellow, 10, 190)
@@ -397,10 +397,10 @@ Public Class Form1
         End If
         If flightMode = 1 Then
             bb3.getPrimarySurface.DrawLine(GDGreen, xOff, yOff, CSng(shipDirX + xOff), CSng(shipDirY + yOff))
-            bb3.getPrimarySurface.FillPie(WhiteBrush, CInt(shipDirX + xOff) - 3, CInt(shipDirY + yOff) - 3, 5, 5, 0, 360)
+            bb3.getPrimarySurface.FillPie(brushLime, CInt(shipDirX + xOff) - 3, CInt(shipDirY + yOff) - 3, 5, 5, 0, 360)
         End If
         If flightMode = 2 Then
-            bb3.getPrimarySurface.FillPie(WhiteBrush, CInt(shipDirX + xOff) - 3, CInt(shipDirY + yOff) - 3, 5, 5, 0, 360)
+            bb3.getPrimarySurface.FillPie(brushLime, CInt(shipDirX + xOff) - 3, CInt(shipDirY + yOff) - 3, 5, 5, 0, 360)
         End If
 
         bb3.getPrimarySurface.DrawEllipse(GDGray, CSng(xOff - (pixelRadiusX / 2)), CSng(yOff - (pixelRadiusY / 2)), pixelRadiusX, pixelRadiusY)
