@@ -12,10 +12,10 @@ Public Class Form1
 
     Dim tGTL As String
     Dim mapImage As Bitmap
-    Dim rect1, rect2 As RectangleF
+    Dim sourceRect, destRect As RectangleF
     Dim sourceWidth As Integer
     Dim sourceHeight As Integer
-    Dim d, e As Integer
+    Dim bankMarkerX, pitchMarkerY As Integer
 #Region " Util Functions"
 #Region " InitialiseApp "
     ''' <summary>
@@ -52,7 +52,7 @@ Public Class Form1
             End If
         Next
     End Function
-    Private Function removeRequets(ByVal index As Integer)
+    Private Function removeRequestAt(ByVal index As Integer)
         nRequests.Remove(index)
 
     End Function
@@ -89,7 +89,7 @@ Public Class Form1
                 ' message.
                 sendData("START")
             End If
-        Catch Exept As Exception
+        Catch ex As Exception
             MsgBox("Unable to connect")
         End Try
 
@@ -409,7 +409,7 @@ Public Class Form1
 
     End Function
     Public Function renderMap()
-        Static head As Double = 180 / Math.PI
+        Static RadDeg As Double = 180 / Math.PI
         Static shipPosX As Integer
         Static shipPosY As Integer
         Static offsetX As Integer
@@ -438,10 +438,10 @@ Public Class Form1
         offsetY = sourceHeight / 2
 
 
-        ' Longitude and latitude are in radians and head converts them to degrees. Latitude is
+        ' Longitude and latitude are in radians and RadDeg converts them to degrees. Latitude is
         ' negated so north plots upward. The shipPos fields are Integer, so each step rounds.
-        shipPosX = head * shp.gp.longitude
-        shipPosY = head * (-shp.gp.latitude)
+        shipPosX = RadDeg * shp.gp.longitude
+        shipPosY = RadDeg * (-shp.gp.latitude)
 
         ' The map is equirectangular: 640 px span 360° and 320 px span 180°. Example: 0.5 rad
         ' longitude → 29° → 52 → 372 source pixels → 488 in the 840 px box.
@@ -454,20 +454,20 @@ Public Class Form1
         shipPosX = shipPosX * pb2.Width / sourceWidth
         shipPosY = shipPosY * pb2.Height / sourceHeight
 
-        rect1.X = 0.0F
-        rect1.Y = 0.0F
-        rect1.Width = sourceWidth
-        rect1.Height = sourceHeight
+        sourceRect.X = 0.0F
+        sourceRect.Y = 0.0F
+        sourceRect.Width = sourceWidth
+        sourceRect.Height = sourceHeight
 
-        rect2.X = 0.0F
-        rect2.Y = 0.0F
-        rect2.Width = pb2.Width
-        rect2.Height = pb2.Height
+        destRect.X = 0.0F
+        destRect.Y = 0.0F
+        destRect.Width = pb2.Width
+        destRect.Height = pb2.Height
 
         bb2.getPrimarySurface.Clear(Color.Black)
         If mapImage Is Nothing Then
         Else
-            bb2.getPrimarySurface.DrawImage(mapImage, rect2, rect1, GraphicsUnit.Pixel)
+            bb2.getPrimarySurface.DrawImage(mapImage, destRect, sourceRect, GraphicsUnit.Pixel)
         End If
         bb2.getPrimarySurface.FillPie(Brush1, shipPosX, shipPosY, 3, 3, 0, 360)
         bb2.getPrimarySurface.DrawLine(pen1, shipPosX, 0, shipPosX, pb2.Height)
@@ -477,7 +477,7 @@ Public Class Form1
 
     End Function
     Public Function renderAttitudeDisplay()
-        Dim [aS] As ShipElements = focusShip
+        Dim shp As ShipElements = focusShip
         bb1.getPrimarySurface.Clear(Color.Black)
 
         Dim offsetX, offsetY As Integer
@@ -517,21 +517,21 @@ Public Class Form1
 
         ' The scale is 0.75 px per degree, so +90° and -90° land about 67 px above and below 102,
         ' at the 35 and 170 tick marks.
-        e = 102 - (0.75 * [aS].at.pitch)
-        bb1.getPrimarySurface.DrawLine(bbPitch, 30 + offsetX, e + offsetY, 40 + offsetX, e + offsetY)
-        bb1.getPrimarySurface.DrawString(Math.Round([aS].at.pitch, 0), Label2.Font, brushOrange, 5 + 50 + offsetX, e - 5 + offsetY)
+        pitchMarkerY = 102 - (0.75 * shp.at.pitch)
+        bb1.getPrimarySurface.DrawLine(bbPitch, 30 + offsetX, pitchMarkerY + offsetY, 40 + offsetX, pitchMarkerY + offsetY)
+        bb1.getPrimarySurface.DrawString(Math.Round(shp.at.pitch, 0), Label2.Font, brushOrange, 5 + 50 + offsetX, pitchMarkerY - 5 + offsetY)
 
         ' The scale is 0.375 px per degree, so ±180° lands 67.5 px from 157, at the 90 and 225
         ' ends. Positive bank moves the marker left and is labelled L.
-        d = 157 - (0.375 * [aS].at.bank)
-        bb1.getPrimarySurface.DrawLine(bbPitch, d + offsetX, 45 + offsetY, d + offsetX, 55 + offsetY)
+        bankMarkerX = 157 - (0.375 * shp.at.bank)
+        bb1.getPrimarySurface.DrawLine(bbPitch, bankMarkerX + offsetX, 45 + offsetY, bankMarkerX + offsetX, 55 + offsetY)
 
-        If [aS].at.bank < 0 Then tGTL = Math.Abs(Math.Round([aS].at.bank, 0)) & "R"
-        If [aS].at.bank > 0 Then tGTL = Math.Abs(Math.Round([aS].at.bank, 0)) & "L"
-        If [aS].at.bank = 0 Then tGTL = Math.Abs(Math.Round([aS].at.bank, 0))
+        If shp.at.bank < 0 Then tGTL = Math.Abs(Math.Round(shp.at.bank, 0)) & "R"
+        If shp.at.bank > 0 Then tGTL = Math.Abs(Math.Round(shp.at.bank, 0)) & "L"
+        If shp.at.bank = 0 Then tGTL = Math.Abs(Math.Round(shp.at.bank, 0))
 
 
-        bb1.getPrimarySurface.DrawString(tGTL, Label2.Font, brushOrange, d - 10 + offsetX, 65 + offsetY)
+        bb1.getPrimarySurface.DrawString(tGTL, Label2.Font, brushOrange, bankMarkerX - 10 + offsetX, 65 + offsetY)
 
 
         bb1.renderPrimarySurface()
