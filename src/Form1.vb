@@ -294,7 +294,6 @@ Public Class Form1
 
     End Function
     Public Function renderOrbitDisplay()
-        Static RadDeg As Double = 180 / Math.PI
         Static DegRad As Double = Math.PI / 180
         Static earthRadius As Double = 6378.1
         Static moonRadius As Double = 1737.4
@@ -318,12 +317,12 @@ Public Class Form1
         bb3.getPrimarySurface.DrawString("Major Body: " & sX.ke.majorbody, f, brushLime, 10, 10)
         bb3.getPrimarySurface.DrawString("SMa: " & getExpString(sX.ke.sma, 4), f, brushLime, 10, 30)
         bb3.getPrimarySurface.DrawString("Alt: " & getExpString(sX.ke.altitude, 4), f, brushLime, 10, 50)
-        bb3.getPrimarySurface.DrawString("Ecc: " & CStr(sX.ke.ecc), f, brushLime, 10, 70)
-        bb3.getPrimarySurface.DrawString("Inc: " & CStr(sX.ke.inc), f, brushLime, 10, 90)
-        bb3.getPrimarySurface.DrawString("LAN: " & CStr(sX.ke.lan), f, brushLime, 10, 110)
-        bb3.getPrimarySurface.DrawString("trL: " & CStr(Math.Round(sX.ke.trl, 2)), f, brushLime, 10, 130)
-        bb3.getPrimarySurface.DrawString("LPe: " & CStr(sX.ke.lpe), f, brushLime, 10, 150)
-        bb3.getPrimarySurface.DrawString("MLe: " & CStr(sX.ke.mle), f, brushLime, 10, 170)
+        bb3.getPrimarySurface.DrawString("Ecc: " & sX.ke.ecc, f, brushLime, 10, 70)
+        bb3.getPrimarySurface.DrawString("Inc: " & sX.ke.inc, f, brushLime, 10, 90)
+        bb3.getPrimarySurface.DrawString("LAN: " & sX.ke.lan, f, brushLime, 10, 110)
+        bb3.getPrimarySurface.DrawString("trL: " & Math.Round(sX.ke.trl, 2), f, brushLime, 10, 130)
+        bb3.getPrimarySurface.DrawString("LPe: " & sX.ke.lpe, f, brushLime, 10, 150)
+        bb3.getPrimarySurface.DrawString("MLe: " & sX.ke.mle, f, brushLime, 10, 170)
         ' The radius minus the body's radius in metres gives altitude, e.g. 6,578,100 m around Earth
         ' shows as "200K".
         bb3.getPrimarySurface.DrawString("PeA: " & getExpString(sX.ke.peA - (bodyRadius * 1000), 2), f, brushYellow, 10, 190)
@@ -726,7 +725,7 @@ Public Class Form1
             If simTimeMinutes.Length = 1 Then simTimeMinutes = "0" & simTimeMinutes
             If simTimeHours.Length = 1 Then simTimeHours = "00" & simTimeHours
             If simTimeHours.Length = 2 Then simTimeHours = "0" & simTimeHours
-            Label5.Text = simTimeHours.ToString + ":" + simTimeMinutes.ToString + ":" + simTimeSec
+            Label5.Text = simTimeHours + ":" + simTimeMinutes + ":" + simTimeSec
         End If
     End Sub
 #End Region
@@ -774,13 +773,13 @@ Public Class Form1
             End If
             If mobjSocketClient.State = VB.vbs.ClientState.waiting Then nS.xfer = True
             If mobjSocketClient.State = VB.vbs.ClientState.connecting Then nS.xfer = True
-            ' Any state above 0 counts as connected and advances the reply timeout.
-            If mobjSocketClient.State > 0 Then
+            ' Any state above closed counts as connected and advances the reply timeout.
+            If mobjSocketClient.State > VB.vbs.ClientState.closed Then
                 nS.connection = True
                 receiveTimeOut += 1
                 ' Timer2 ticks every 50 ms, so more than 20 ticks without a reply is about 1.05 s
                 ' of silence before the link is dropped.
-                If receiveTimeOut > 20 And mobjSocketClient.State > 0 Then
+                If receiveTimeOut > 20 And mobjSocketClient.State > VB.vbs.ClientState.closed Then
                     ' Disconnect tcp connection and clean up object
                     mobjSocketClient.Disconnect()
                     mobjSocketClient = Nothing
