@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 8 to 13: what the header, the map, the fuel bars and the flight tab show of the stand-in's
+''' What the header, the map, the fuel bars and the flight tab show of the stand-in's
 ''' state file, and how they follow an edit of it.
 ''' </summary>
 Public Class DisplayTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2 to 7 and 14: the link to the server, through Form1's buttons, against the stand-in.
+''' The link to the server, through Form1's buttons, against the stand-in.
 ''' </summary>
 Public Class LinkTests
     <Fact>
